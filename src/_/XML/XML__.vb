@@ -205,14 +205,14 @@ Public Class XML操作
                 If xn.Name = "ID" Then
                     Dim Item = New QQAccount
                     Dim xa As XmlAttributeCollection = xn.Attributes
-                    Item.Number = xa.Item("Number").Value
-                    Item.name = xa.Item("Name").Value
-                    Item.password = xa.Item("Password").Value
-                    Item.lastLoginTime = xa.Item("LastLoginTime").Value
-                    Item.keyId = xa.Item("KeyId").Value
-                    Item.liebiao = CBool(xa.Item("liebiao").Value)
-                    Item.isStealth = xa.Item("IsStealth").Value
-                    Item.flashKey = xa.Item("FlashKey").Value
+                    Item.Number = xa.ItemOf("Number").Value
+                    Item.name = xa.ItemOf("Name").Value
+                    Item.password = xa.ItemOf("Password").Value
+                    Item.lastLoginTime = xa.ItemOf("LastLoginTime").Value
+                    Item.keyId = xa.ItemOf("KeyId").Value
+                    Item.liebiao = CBool(xa.ItemOf("liebiao").Value)
+                    Item.isStealth = xa.ItemOf("IsStealth").Value
+                    Item.flashKey = xa.ItemOf("FlashKey").Value
                     allItem.Add(Item)
                 End If
             Next
