@@ -85,12 +85,12 @@ Module 系统
             Case Else
                 If QQ路径 = "" Then 修改QQ路径()
                 If QQ路径 = "" Then Exit Sub
-                Dim 号码们 = QQ信息.FindAll(Function(号码) 号码.liebiao)
-                If 方式 = 运行方式.开启_单用户 OrElse 方式 = 运行方式.创建快捷方式_单用户 Then
+                Dim 单用户 = 方式 = 运行方式.开启_单用户 OrElse 方式 = 运行方式.创建快捷方式_单用户
+                If 单用户 Then
                     值.号码.lastLoginTime = Now.ToString()
                     保存账号(值.号码)
-                    号码们 = New List(Of 类.XML.QQAccount) From {值.号码}
                 End If
+                Dim 号码们 = If(单用户, New List(Of 类.XML.QQAccount) From {值.号码}, QQ信息.FindAll(Function(号码) 号码.liebiao))
                 Dim 程序 = IO.Path.Combine(QQ路径, "QQ.exe")
                 For Each 号码 In 号码们
                     Dim 参数 = "/START QQUIN:" & 号码.Number & " PWDHASH:" & XML操作.HashBase64(密码加密解密(号码.password, False, 密码密钥)) & " /STAT:" & 号码.isStealth
