@@ -230,7 +230,7 @@ Public Class XML操作
             xmlFile.Load(xmlFilePath)
             Dim myNodeList As XmlNodeList = xmlFile.GetElementsByTagName("Record").Item(0).ChildNodes
             For Each item As QQAccount In items
-                For Each myNode As XmlNode In myNodeList
+                For Each myNode As XmlNode In myNodeList.Cast(Of XmlNode)().ToList()
                     Dim myAttributes As XmlAttributeCollection = myNode.Attributes
                     If myNode.Name = "ID" And myAttributes("Number").Value = item.Number Then
                         Dim parentNode As XmlNode = myNode.ParentNode
@@ -292,7 +292,7 @@ Public Class XML操作
             xmlFile.Load(xmlFilePath)
             Dim myNodeList As XmlNodeList = xmlFile.SelectSingleNode("Account").ChildNodes
             For Each myNode As XmlNode In myNodeList
-                If myNode.Name = "Number" AndAlso myNode.Attributes.Item("ID").Value = item.Number Then
+                If myNode.Name = "Number" AndAlso myNode.Attributes.ItemOf("ID").Value = item.Number Then
                     Dim xmlMyNodes As XmlNodeList = myNode.ChildNodes
                     For Each xmlMyNode As XmlNode In xmlMyNodes
                         Select Case xmlMyNode.Name
@@ -376,7 +376,7 @@ Public Class XML操作
         For Each myNode As XmlNode In myNodeList
             If myNode.Name = "Number" Then
                 Dim Item = New Account
-                Item.Number = myNode.Attributes.Item("ID").Value
+                Item.Number = myNode.Attributes.ItemOf("ID").Value
                 Dim ele As XmlElement = CType(myNode, XmlElement)
                 Dim xmlMyNodes As XmlNodeList = ele.ChildNodes
                 For Each xmlMyNode As XmlNode In xmlMyNodes
