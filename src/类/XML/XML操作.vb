@@ -59,19 +59,15 @@ Public Class XML操作
     End Sub
     '提供初始化存储QQ路径的
     Public Function GetQQPath(ByVal xmlFilePath As String) As String
-        Dim result As String
         Dim xmlFile As XmlDocument = New XmlDocument()
         xmlFile.Load(xmlFilePath)
-        result = ""
         Dim nodes As XmlNode = xmlFile.GetElementsByTagName("QQpath").Item(0)
-        result = nodes.Attributes.GetNamedItem("val").Value
-        Return result
+        Return nodes.Attributes.GetNamedItem("val").Value
     End Function
     'XML更新QQ路径的
     Public Sub UpdateQQPath(ByVal xmlFilePath As String, ByVal qqQath As String)
         Dim xmlFile As XmlDocument = New XmlDocument()
         xmlFile.Load(xmlFilePath)
-        Dim result As String = ""
         Dim nodes As XmlNode = xmlFile.GetElementsByTagName("QQpath").Item(0)
         Dim nodeAtt As XmlNode = nodes.Attributes.GetNamedItem("val")
         nodeAtt.Value = qqQath
@@ -80,20 +76,16 @@ Public Class XML操作
 
     '提供初始化存储QQDRQ_V的
     Public Function GetQQDRQ_V(ByVal xmlFilePath As String) As String
-        Dim result As String
         Dim xmlFile As XmlDocument = New XmlDocument()
         xmlFile.Load(xmlFilePath)
 
-        result = ""
         Dim myNodes As XmlNode = xmlFile.GetElementsByTagName("QQDRQ_V").Item(0)
-        result = myNodes.Attributes.GetNamedItem("val").Value
-        Return result
+        Return myNodes.Attributes.GetNamedItem("val").Value
     End Function
     'XML更新QQDRQ_V的
     Public Sub UpdateQQDRQ_V(ByVal xmlFilePath As String, ByVal QQDRQ_V As String)
         Dim xmlFile As XmlDocument = New XmlDocument()
         xmlFile.Load(xmlFilePath)
-        Dim result As String = ""
         Dim myNodes As XmlNode = xmlFile.GetElementsByTagName("QQDRQ_V").Item(0)
         Dim nodeAtt As XmlNode = myNodes.Attributes.GetNamedItem("val")
         nodeAtt.Value = QQDRQ_V
@@ -127,7 +119,6 @@ Public Class XML操作
     Public Sub UpdateQidong(ByVal xmlFilePath As String, ByVal QQDRQ_V As String)
         Dim xmlFile As XmlDocument = New XmlDocument()
         xmlFile.Load(xmlFilePath)
-        Dim result As String = ""
         Dim myNode As XmlNode = xmlFile.GetElementsByTagName("QQDRQ_V").Item(0)
         Dim myNodeAtt As XmlNode = myNode.Attributes.GetNamedItem("DuoYongHu")
 
@@ -354,7 +345,7 @@ Public Class XML操作
 
     '对字符串哈希计算后用base64编码，适用于密码、账号这些，带XML文件，现在就是QQ登入器版本1.1以前还在使用
     Public Function HashBase64(ByVal str As String) As String
-        Dim buffer As [Byte]() = New [Byte](str.Length) {}
+        Dim buffer As Byte() = New Byte(str.Length) {}
         Try
             '1.创建MD5对象
             Dim md5 As MD5 = New MD5CryptoServiceProvider()
@@ -377,8 +368,7 @@ Public Class XML操作
             If myNode.Name = "Number" Then
                 Dim Item = New Account
                 Item.Number = myNode.Attributes.ItemOf("ID").Value
-                Dim ele As XmlElement = CType(myNode, XmlElement)
-                Dim xmlMyNodes As XmlNodeList = ele.ChildNodes
+                Dim xmlMyNodes As XmlNodeList = myNode.ChildNodes
                 For Each xmlMyNode As XmlNode In xmlMyNodes
                     Select Case xmlMyNode.Name
                         Case "Name"

@@ -5,7 +5,7 @@ Namespace 类.文件
 Public Class 加密解密
 
     ' 在文件中加密一个字符串
-    Public Sub EncryptTextToFile(ByVal [Data] As [String], ByVal FileName As String, ByVal Key As Byte(), ByVal IV As Byte())
+    Public Sub EncryptTextToFile(ByVal Data As String, ByVal FileName As String, ByVal Key As Byte(), ByVal IV As Byte())
         Try
             ' 创建新的Rijndael，设置密钥
             ' Rijndael。Create（）创建Rijndael的一个实现
@@ -19,7 +19,7 @@ Public Class 加密解密
             Dim sWriter = New StreamWriter(cStream)
             Try
                 ' 把明文写到流加密
-                sWriter.WriteLine([Data])
+                sWriter.WriteLine(Data)
             Catch e As Exception
                 Console.WriteLine("An 错误出现： {0}", e.Message)
                 Throw
@@ -37,7 +37,7 @@ Public Class 加密解密
     End Sub
 
     ' 从文件中解密一个字符串
-    Public Function DecryptTextFromFile(ByVal FileName As String, ByVal Key As Byte(), ByVal IV As Byte()) As [String]
+    Public Function DecryptTextFromFile(ByVal FileName As String, ByVal Key As Byte(), ByVal IV As Byte()) As String
         Try
             ' 创建新的Rijndael，设置密钥
             ' Rijndael。Create（）创建Rijndael的一个实现
@@ -49,10 +49,8 @@ Public Class 加密解密
             Dim cStream = New CryptoStream(fStream, decryptor, CryptoStreamMode.Read)
             ' 创建一个Stream写到读对象
             Dim sReader = New StreamReader(cStream)
-            ' 用结果
-            Dim val As [String] = Nothing
             ' 将解密密文
-            Dim line As [String] = Nothing
+            Dim line As String = Nothing
             Try
                 ' 从流到密文 
                 ' 解密
@@ -65,8 +63,7 @@ Public Class 加密解密
                 cStream.Close()
                 fStream.Close()
             End Try
-            val = line
-            Return val
+            Return line
         Catch eCrypt As CryptographicException
             Console.WriteLine("一个加密错误出现： {0}", eCrypt.Message)
             Return Nothing
