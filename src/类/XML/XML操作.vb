@@ -28,21 +28,21 @@ Public Class XML操作
             xn1 = newXmlDoc.GetElementsByTagName("Option").Item(0)
         End If
         If newXmlDoc.GetElementsByTagName("QQpath").Count = 0 Then
-            Dim UrlElement = newXmlDoc.CreateElement("QQpath")
-            Dim UrlPropertyVal = newXmlDoc.CreateNode(XmlNodeType.Attribute, "val", "")
-            UrlPropertyVal.Value = ""
-            UrlElement.Attributes.SetNamedItem(UrlPropertyVal)
-            xn1.AppendChild(UrlElement)
+            Dim QQpathElement = newXmlDoc.CreateElement("QQpath")
+            Dim valProperty = newXmlDoc.CreateNode(XmlNodeType.Attribute, "val", "")
+            valProperty.Value = ""
+            QQpathElement.Attributes.SetNamedItem(valProperty)
+            xn1.AppendChild(QQpathElement)
         End If
         If newXmlDoc.GetElementsByTagName("QQDRQ_V").Count = 0 Then
-            Dim UrlElement = newXmlDoc.CreateElement("QQDRQ_V")
-            Dim DuoYongHuPropertyURL = newXmlDoc.CreateNode(XmlNodeType.Attribute, "DuoYongHu", "")
-            Dim UrlPropertyVal = newXmlDoc.CreateNode(XmlNodeType.Attribute, "val", "")
-            UrlPropertyVal.Value = ""
-            UrlElement.Attributes.SetNamedItem(UrlPropertyVal)
-            DuoYongHuPropertyURL.Value = ""
-            UrlElement.Attributes.SetNamedItem(DuoYongHuPropertyURL)
-            xn1.AppendChild(UrlElement)
+            Dim QQDRQ_VElement = newXmlDoc.CreateElement("QQDRQ_V")
+            Dim DuoYongHuProperty = newXmlDoc.CreateNode(XmlNodeType.Attribute, "DuoYongHu", "")
+            Dim valProperty = newXmlDoc.CreateNode(XmlNodeType.Attribute, "val", "")
+            valProperty.Value = ""
+            QQDRQ_VElement.Attributes.SetNamedItem(valProperty)
+            DuoYongHuProperty.Value = ""
+            QQDRQ_VElement.Attributes.SetNamedItem(DuoYongHuProperty)
+            xn1.AppendChild(QQDRQ_VElement)
         End If
 
         Dim xn2 As XmlNode
@@ -65,12 +65,12 @@ Public Class XML操作
         Return nodes.Attributes.GetNamedItem("val").Value
     End Function
     'XML更新QQ路径的
-    Public Sub UpdateQQPath(ByVal xmlFilePath As String, ByVal qqQath As String)
+    Public Sub UpdateQQPath(ByVal xmlFilePath As String, ByVal qqPath As String)
         Dim xmlFile As XmlDocument = New XmlDocument()
         xmlFile.Load(xmlFilePath)
         Dim nodes As XmlNode = xmlFile.GetElementsByTagName("QQpath").Item(0)
         Dim nodeAtt As XmlNode = nodes.Attributes.GetNamedItem("val")
-        nodeAtt.Value = qqQath
+        nodeAtt.Value = qqPath
         xmlFile.Save(xmlFilePath)
     End Sub
 
@@ -100,14 +100,14 @@ Public Class XML操作
         xmlFile.Load(xmlFilePath)
         Dim result As Boolean = False
 
-        Dim myNodeList = xmlFile.GetElementsByTagName("QQDRQ_V").Item(0).Attributes.GetNamedItem("DuoYongHu")
-        If myNodeList Is Nothing Then
+        Dim myNodeAtt = xmlFile.GetElementsByTagName("QQDRQ_V").Item(0).Attributes.GetNamedItem("DuoYongHu")
+        If myNodeAtt Is Nothing Then
             Return Nothing
         End If
 
-        If myNodeList.Value = "" Then
+        If myNodeAtt.Value = "" Then
         Else
-            If CType(myNodeList.Value, Boolean) Then
+            If CType(myNodeAtt.Value, Boolean) Then
                 Return True
             End If
         End If
@@ -116,18 +116,18 @@ Public Class XML操作
     End Function
 
     'XML更新多用户启动的方法
-    Public Sub UpdateQidong(ByVal xmlFilePath As String, ByVal QQDRQ_V As String)
+    Public Sub UpdateQidong(ByVal xmlFilePath As String, ByVal DuoYongHu As String)
         Dim xmlFile As XmlDocument = New XmlDocument()
         xmlFile.Load(xmlFilePath)
         Dim myNode As XmlNode = xmlFile.GetElementsByTagName("QQDRQ_V").Item(0)
         Dim myNodeAtt As XmlNode = myNode.Attributes.GetNamedItem("DuoYongHu")
 
         If myNodeAtt Is Nothing Then
-            Dim myNodeList = xmlFile.CreateNode(XmlNodeType.Attribute, "DuoYongHu", "")
-            myNodeList.Value = QQDRQ_V
-            myNode.Attributes.SetNamedItem(myNodeList)
+            Dim DuoYongHuProperty = xmlFile.CreateNode(XmlNodeType.Attribute, "DuoYongHu", "")
+            DuoYongHuProperty.Value = DuoYongHu
+            myNode.Attributes.SetNamedItem(DuoYongHuProperty)
         Else
-            myNodeAtt.Value = QQDRQ_V
+            myNodeAtt.Value = DuoYongHu
         End If
 
         xmlFile.Save(xmlFilePath)
