@@ -61,15 +61,15 @@ Public Class XML操作
     Public Function GetQQPath(ByVal xmlFilePath As String) As String
         Dim xmlFile As XmlDocument = New XmlDocument()
         xmlFile.Load(xmlFilePath)
-        Dim nodes As XmlNode = xmlFile.GetElementsByTagName("QQpath").Item(0)
-        Return nodes.Attributes.GetNamedItem("val").Value
+        Dim node As XmlNode = xmlFile.GetElementsByTagName("QQpath").Item(0)
+        Return node.Attributes.GetNamedItem("val").Value
     End Function
     'XML更新QQ路径的
     Public Sub UpdateQQPath(ByVal xmlFilePath As String, ByVal qqPath As String)
         Dim xmlFile As XmlDocument = New XmlDocument()
         xmlFile.Load(xmlFilePath)
-        Dim nodes As XmlNode = xmlFile.GetElementsByTagName("QQpath").Item(0)
-        Dim nodeAtt As XmlNode = nodes.Attributes.GetNamedItem("val")
+        Dim node As XmlNode = xmlFile.GetElementsByTagName("QQpath").Item(0)
+        Dim nodeAtt As XmlNode = node.Attributes.GetNamedItem("val")
         nodeAtt.Value = qqPath
         xmlFile.Save(xmlFilePath)
     End Sub
@@ -79,15 +79,15 @@ Public Class XML操作
         Dim xmlFile As XmlDocument = New XmlDocument()
         xmlFile.Load(xmlFilePath)
 
-        Dim myNodes As XmlNode = xmlFile.GetElementsByTagName("QQDRQ_V").Item(0)
-        Return myNodes.Attributes.GetNamedItem("val").Value
+        Dim myNode As XmlNode = xmlFile.GetElementsByTagName("QQDRQ_V").Item(0)
+        Return myNode.Attributes.GetNamedItem("val").Value
     End Function
     'XML更新QQDRQ_V的
     Public Sub UpdateQQDRQ_V(ByVal xmlFilePath As String, ByVal QQDRQ_V As String)
         Dim xmlFile As XmlDocument = New XmlDocument()
         xmlFile.Load(xmlFilePath)
-        Dim myNodes As XmlNode = xmlFile.GetElementsByTagName("QQDRQ_V").Item(0)
-        Dim nodeAtt As XmlNode = myNodes.Attributes.GetNamedItem("val")
+        Dim myNode As XmlNode = xmlFile.GetElementsByTagName("QQDRQ_V").Item(0)
+        Dim nodeAtt As XmlNode = myNode.Attributes.GetNamedItem("val")
         nodeAtt.Value = QQDRQ_V
         xmlFile.Save(xmlFilePath)
     End Sub
@@ -165,9 +165,9 @@ Public Class XML操作
         liebiaoProperty.Value = CStr(item.liebiao)
         idEle.Attributes.SetNamedItem(liebiaoProperty)
 
-        Dim ischeckProperty = xmlFile.CreateNode(XmlNodeType.Attribute, "IsStealth", "")
-        ischeckProperty.Value = item.isStealth
-        idEle.Attributes.SetNamedItem(ischeckProperty)
+        Dim isStealthProperty = xmlFile.CreateNode(XmlNodeType.Attribute, "IsStealth", "")
+        isStealthProperty.Value = item.isStealth
+        idEle.Attributes.SetNamedItem(isStealthProperty)
 
         Dim keyidProperty = xmlFile.CreateNode(XmlNodeType.Attribute, "KeyId", "")
         keyidProperty.Value = item.keyId
@@ -407,11 +407,11 @@ Public Class QQAccount
     Public Sub Account()
     End Sub
 
-    Sub Account(ByVal number As String, ByVal name As String, ByVal pwd As String, ByVal ischeck As String, ByVal flashkey As String)
+    Sub Account(ByVal number As String, ByVal name As String, ByVal pwd As String, ByVal isStealth As String, ByVal flashkey As String)
         Me.Number = number
         Me.name = name
         Me.password = pwd
-        Me.isStealth = ischeck
+        Me.isStealth = isStealth
         Me.flashKey = flashkey
     End Sub
 End Class
@@ -427,11 +427,11 @@ Public Class Account
     Public Sub Account()
     End Sub
 
-    Sub Account(ByVal number As String, ByVal name As String, ByVal pwd As String, ByVal ischeck As String, ByVal flashkey As String)
+    Sub Account(ByVal number As String, ByVal name As String, ByVal pwd As String, ByVal isStealth As String, ByVal flashkey As String)
         Me.Number = number
         Me.name = name
         Me.password = pwd
-        Me.isStealth = ischeck
+        Me.isStealth = isStealth
         Me.flashKey = flashkey
     End Sub
 End Class
